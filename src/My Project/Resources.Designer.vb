@@ -1,0 +1,79 @@
+'------------------------------------------------------------------------------
+' Strongly typed access to My Project\Resources.resx.
+'------------------------------------------------------------------------------
+
+Option Strict On
+Option Explicit On
+
+Namespace My.Resources
+
+    '''<summary>
+    '''  A strongly-typed resource class, for looking up localized strings, etc.
+    '''</summary>
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),
+     Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
+    Friend Module Resources
+
+        Private resourceMan As Global.System.Resources.ResourceManager
+
+        Private resourceCulture As Global.System.Globalization.CultureInfo
+
+        '''<summary>
+        '''  Returns the cached ResourceManager instance used by this class.
+        '''</summary>
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("SeldeRa.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Overrides the current thread's CurrentUICulture property for all
+        '''  resource lookups using this strongly typed resource class.
+        '''</summary>
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>
+        Friend Property Culture() As Global.System.Globalization.CultureInfo
+            Get
+                Return resourceCulture
+            End Get
+            Set(ByVal value As Global.System.Globalization.CultureInfo)
+                resourceCulture = value
+            End Set
+        End Property
+
+        Friend ReadOnly Property lang_de() As String
+            Get
+                Return ResourceManager.GetString("lang_de", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property lang_en() As String
+            Get
+                Return ResourceManager.GetString("lang_en", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property lang_it() As String
+            Get
+                Return ResourceManager.GetString("lang_it", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property MoR() As Global.System.Drawing.Icon
+            Get
+                Return CType(ResourceManager.GetObject("MoR", resourceCulture), Global.System.Drawing.Icon)
+            End Get
+        End Property
+
+        Friend ReadOnly Property SeldeRa() As Global.System.Drawing.Icon
+            Get
+                Return CType(ResourceManager.GetObject("SeldeRa", resourceCulture), Global.System.Drawing.Icon)
+            End Get
+        End Property
+    End Module
+End Namespace

@@ -252,7 +252,12 @@ Public Class frmMain
 
     Private Sub txtRaceName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim txt As TextBox = CType(sender, TextBox)
-        CType(CType(txt.Parent, PanelWatch).Tag, RaceProperty).RaceName = txt.Text
+        Dim race As RaceProperty = CType(CType(txt.Parent, PanelWatch).Tag, RaceProperty)
+        ' Only a real change marks the plan as changed, so filling the panels on load does not.
+        If race.RaceName <> txt.Text Then
+            IsListCronoTimerChanged = True
+        End If
+        race.RaceName = txt.Text
     End Sub
 
     ''' <summary>
@@ -888,16 +893,16 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Does nothing while the list is empty. The last backslash splits the current name into
-    ''' folder and file for the dialog.
+    ''' Does nothing while the list is empty. The current name is split into folder and file
+    ''' for the dialog.
     ''' </summary>
     Private Sub mnuSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveAs.Click
         Dim sFileName As String = ""
         Dim sPath As String = ""
         If clvRaces.items.Count > 0 Then
             If CurrentFileName <> "" Then
-                sFileName = CurrentFileName.Substring(CurrentFileName.LastIndexOf("\") + 1)
-                sPath = CurrentFileName.Substring(0, CurrentFileName.LastIndexOf("\"))
+                sFileName = Path.GetFileName(CurrentFileName)
+                sPath = Path.GetDirectoryName(CurrentFileName)
             End If
             SaveFileDialog1.Filter = "File-Race (*.cysaria)| *.cysaria"
             SaveFileDialog1.InitialDirectory = sPath
@@ -948,7 +953,7 @@ Public Class frmMain
     Private Function CreateListToFile(ByVal Filename As String) As String()
         Dim race As RaceProperty
         Dim lstFile As New List(Of String)
-        lstFile.Add("[v3.06]|" & Filename.Substring(Filename.LastIndexOf("\") + 1))
+        lstFile.Add("[v3.06]|" & Path.GetFileName(Filename))
         Dim arrFile As String()
         Dim sb As StringBuilder
         For i As Integer = 0 To lstCronoTimer.Count - 1

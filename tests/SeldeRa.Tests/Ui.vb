@@ -45,14 +45,21 @@ Friend Module Ui
                     Exit Sub
                 End If
                 Dim stepNow As Object = queue.Dequeue()
-                If TypeOf stepNow Is Action(Of Form) Then
-                    DirectCast(stepNow, Action(Of Form))(dlg)
-                ElseIf CStr(stepNow).StartsWith("/") Then
-                    Find(Of ComboBox)(dlg).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = CStr(stepNow)
-                    Find(Of Button)(dlg).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
-                Else
-                    Find(Of Button)(dlg).First(Function(b) b.Text = CStr(stepNow)).PerformClick()
-                End If
+                Try
+                    If TypeOf stepNow Is Action(Of Form) Then
+                        DirectCast(stepNow, Action(Of Form))(dlg)
+                    ElseIf CStr(stepNow).StartsWith("/") Then
+                        Find(Of ComboBox)(dlg).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = CStr(stepNow)
+                        Find(Of Button)(dlg).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                    Else
+                        Find(Of Button)(dlg).First(Function(b) b.Text = CStr(stepNow)).PerformClick()
+                    End If
+                Catch ex As InvalidOperationException
+                    unanswered = True
+                    Messages.Add("no " & CStr(If(TypeOf stepNow Is String, stepNow, "step")) & " on " & dlg.Text)
+                    dlg.Close()
+                End Try
+
             End Sub
         t.Start()
         Try
@@ -64,7 +71,25 @@ Friend Module Ui
         Assert.Empty(queue)
     End Sub
 
+    ''' <summary>Closes every main window a test left, answering No where it asks to save.</summary>
+    Friend Sub CloseAll()
+        For Each f As frmMain In Application.OpenForms.OfType(Of frmMain)().ToList()
+            Dim t As New System.Windows.Forms.Timer With {.Interval = 20}
+            AddHandler t.Tick,
+                Sub()
+                    For Each dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                        Find(Of Button)(dlg).First(Function(b) b.Text = "No").PerformClick()
+                    Next
+                End Sub
+            t.Start()
+            f.Close()
+            t.Dispose()
+            f.Dispose()
+        Next
+    End Sub
+
     Friend Function Find(Of T As Control)(parent As Control) As List(Of T)
+
         Dim found As New List(Of T)
         For Each c As Control In parent.Controls
             If TypeOf c Is T Then found.Add(DirectCast(c, T))
@@ -95,7 +120,9 @@ Friend Module Ui
     ''' <summary>Right-clicks a panel and picks an item of its context menu.</summary>
     Friend Sub Menu(f As frmMain, pnl As PanelWatch, item As ToolStripMenuItem, ParamArray steps As Object())
         MouseDown(pnl, MouseButtons.Right)
-        Answering(Sub() item.PerformClick(), steps)
+        Dim clicked As MethodInfo = GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Answering(Sub() clicked.Invoke(f.raceContextMenu, {New ToolStripItemClickedEventArgs(item)}), steps)
+
     End Sub
 
     Friend Function Panels(f As frmMain) As List(Of PanelWatch)

@@ -200,4 +200,99 @@ Public Class JobTests
         Assert.False(Panels(f).Any(Function(p) p.cbxSelect.Checked))
     End Sub
 
+    Private Function TempFile(name As String) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "seldera-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Return Path.Combine(dir, name)
+    End Function
+
+    <Fact>
+    Sub SaveThenOpenCronoMilleMiglia_WritesTheSectorsAndRebuildsTheCollapsedStage()
+        Dim f As frmMain = NewPlan(10, 20)
+        Panels(f)(0).txtRaceName.Text = "Bridge"
+        Panels(f)(0).tbtn.Checked = True
+        Dim file As String = TempFile("plan")
+        Answering(Sub() f.mnuSave.PerformClick(), file, "OK")
+        Assert.Equal({"The file has been saved."}, Messages)
+        Assert.Equal({"[v3.06]|plan.cysaria",
+                      "{starttime=0, Timefield=10000, RaceNumber=1, Autostart=1, Autosplit=0, km=0, kmh=0, RaceName=Bridge, color=-1, index=0, Checked=true, Visible=true, IsCountdown=true}",
+                      "{starttime=10000, Timefield=20000, RaceNumber=1, Autostart=0, Autosplit=0, km=0, kmh=0, RaceName=, color=-1, index=1, Checked=false, Visible=false, IsCountdown=true}"},
+                     IO.File.ReadAllLines(file & ".cysaria"))
+        Dim g As frmMain = OpenMain()
+        Answering(Sub() g.mnuOpen.PerformClick(), file & ".cysaria")
+        Assert.Equal("File for: Crono-Mille-Miglia", g.lblFileType.Text)
+        Assert.Equal(file & ".cysaria", g.lblFilename.Text)
+        Assert.Equal("1/1 1/2", Numbers(g))
+        Assert.Equal("Bridge", Panels(g)(0).txtRaceName.Text)
+        Assert.Equal("(2)", Panels(g)(0).lblCount.Text)
+        Assert.False(Panels(g)(1).Visible)
+        Assert.Equal("00:00:10.00", Panels(g)(1).btnStartTime.Text)
+    End Sub
+
+    <Fact>
+    Sub SaveThenOpenMasterOfRegularity_KeepsFirstSectorsAndSynchronousStart()
+        Dim f As frmMain = OpenMain()
+        f.mnuNewMoR.PerformClick()
+        Enter(Panels(f)(0).btnTime, "1", "0")
+        f.btnAddTimer.PerformClick()
+        Enter(Panels(f)(1).btnTime, "2", "0")
+        Click(Panels(f)(1).cbxAstart)
+        Assert.False(Panels(f)(1).btnStartTime.Visible)
+        Dim file As String = TempFile("mor.cysaria")
+        Answering(Sub() f.mnuSaveAs.PerformClick(), file, "OK")
+        Dim lines As String() = IO.File.ReadAllLines(file)
+        Assert.EndsWith(", IsFirstSektor=true}", lines(1))
+        Assert.EndsWith(", IsFirstSektor=false}", lines(2))
+        Assert.Contains("Autostart=2,", lines(2))
+        Dim g As frmMain = OpenMain()
+        Answering(Sub() g.mnuOpen.PerformClick(), file)
+        Assert.Equal("File for: Master-Of-Regularity", g.lblFileType.Text)
+        Assert.Equal(16, g.Icon.Width)
+        Assert.Equal("1/1 1/2", Numbers(g))
+        Assert.Equal("Synchronous start", Panels(g)(1).cbxAstart.Text)
+        Assert.Equal(2, Race(Panels(g)(1)).Autostart)
+    End Sub
+
+    <Fact>
+    Sub SaveAs_AfterThePlanHasANameWritesTheNewFileUnderItsOwnName()
+        Dim f As frmMain = NewPlan(10)
+        Dim file As String = TempFile("first.cysaria")
+        Answering(Sub() f.mnuSave.PerformClick(), file, "OK")
+        Dim copy As String = Path.Combine(Path.GetDirectoryName(file), "copy.cysaria")
+        Answering(Sub() f.mnuSaveAs.PerformClick(), copy, "OK")
+        Assert.Equal("[v3.06]|copy.cysaria", IO.File.ReadAllLines(copy)(0))
+        Assert.Equal(copy, f.lblFilename.Text)
+    End Sub
+
+    <Fact>
+    Sub NoteEditedAfterOpen_IsSavedAndAskedForOnClose()
+        Dim f As frmMain = NewPlan(10)
+        Dim file As String = TempFile("note.cysaria")
+        Answering(Sub() f.mnuSave.PerformClick(), file, "OK")
+        Dim g As frmMain = OpenMain()
+        Answering(Sub() g.mnuOpen.PerformClick(), file)
+        Panels(g)(0).txtRaceName.Text = "Tunnel"
+        Answering(Sub() g.Close(), "Cancel")
+        Assert.Equal({"The plan has been changed." & vbCrLf & vbCrLf & "Do you want to save the changes?"}, Messages)
+        Answering(Sub() g.mnuSave.PerformClick(), "OK")
+        Assert.Contains("RaceName=Tunnel,", IO.File.ReadAllLines(file)(1))
+    End Sub
+
+    <Fact>
+    Sub UnsavedChanges_NewAndCloseAskCancelStaysYesSavesNoDiscards()
+        Dim f As frmMain = NewPlan(10)
+        Answering(Sub() f.mnuNewMoR.PerformClick(), "Cancel")
+        Assert.Equal("File for: Crono-Mille-Miglia", f.lblFileType.Text)
+        Dim file As String = TempFile("kept.cysaria")
+        Answering(Sub() f.mnuNewMoR.PerformClick(), "Yes", file, "OK")
+        Assert.True(IO.File.Exists(file))
+        Assert.Equal("File for: Master-Of-Regularity", f.lblFileType.Text)
+        Answering(Sub() f.mnuNewCYSARIA.PerformClick(), "No")
+        Assert.Equal("File for: Crono-Mille-Miglia", f.lblFileType.Text)
+        Answering(Sub() f.Close(), "Cancel")
+        Assert.True(f.Visible)
+        Answering(Sub() f.Close(), "No")
+        Assert.True(f.IsDisposed)
+    End Sub
+
 End Class

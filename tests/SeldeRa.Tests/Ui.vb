@@ -13,9 +13,9 @@ Friend Module Ui
     ''' <summary>The texts of the message boxes met by the last Answering call.</summary>
     Friend Messages As New List(Of String)
 
-    ''' <summary>Opens the main window as the program does, under an English culture.</summary>
-    Friend Function OpenMain() As frmMain
-        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
+    ''' <summary>Opens the main window as the program does, by default under an English culture.</summary>
+    Friend Function OpenMain(Optional culture As String = "en-US") As frmMain
+        UseCulture(culture)
         Dim f As New frmMain
         f.Show()
         Return f
@@ -69,6 +69,16 @@ Friend Module Ui
         End Try
         Assert.False(unanswered, "a window opened that the test did not answer: " & String.Join(" | ", Messages))
         Assert.Empty(queue)
+    End Sub
+
+    ''' <summary>
+    ''' Sets the culture and empties the texts mLanguage has read, which the program reads once a
+    ''' run and where the first read wins, so each window of a test reads them afresh.
+    ''' </summary>
+    Friend Sub UseCulture(culture As String)
+        Thread.CurrentThread.CurrentCulture = New CultureInfo(culture)
+        Dim texts As FieldInfo = GetType(mLanguage).GetField("mpLang", BindingFlags.NonPublic Or BindingFlags.Static)
+        DirectCast(texts.GetValue(Nothing), Collections.IList).Clear()
     End Sub
 
     ''' <summary>Closes every main window a test left, answering No where it asks to save.</summary>

@@ -169,7 +169,6 @@ Public Class JobTests
         Assert.Equal("1/1 1/2 1/3 1/4 1/5", Numbers(f))
         Assert.Equal("00:00:00.00", Panels(f)(2).btnTime.Text)
         Assert.Equal("00:01:10.00", Panels(f)(2).btnStartTime.Text)
-
     End Sub
 
     <Fact>

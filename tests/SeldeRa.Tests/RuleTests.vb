@@ -180,7 +180,6 @@ Public Class RuleTests
         Enter(Panels(f)(1).btnKmh, "1", "0", "0")
         Assert.Equal("00:01:12.00", Panels(f)(0).btnTime.Text)
         Assert.Equal("5.000", Panels(f)(1).btnKm.Text)
-
     End Sub
 
     <Fact>

@@ -88,7 +88,9 @@ Friend Module Ui
             AddHandler t.Tick,
                 Sub()
                     For Each dlg As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                        Find(Of Button)(dlg).First(Function(b) b.Text = "No").PerformClick()
+                        Dim no As Button = Find(Of Button)(dlg).FirstOrDefault(Function(b) b.Text = "No")
+                        If no Is Nothing Then dlg.Close() Else no.PerformClick()
+
                     Next
                 End Sub
             t.Start()
@@ -132,7 +134,6 @@ Friend Module Ui
         MouseDown(pnl, MouseButtons.Right)
         Dim clicked As MethodInfo = GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance)
         Answering(Sub() clicked.Invoke(f.raceContextMenu, {New ToolStripItemClickedEventArgs(item)}), steps)
-
     End Sub
 
     Friend Function Panels(f As frmMain) As List(Of PanelWatch)

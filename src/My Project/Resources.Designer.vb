@@ -17,8 +17,6 @@ Namespace My.Resources
 
         Private resourceMan As Global.System.Resources.ResourceManager
 
-        Private resourceCulture As Global.System.Globalization.CultureInfo
-
         '''<summary>
         '''  Returns the cached ResourceManager instance used by this class.
         '''</summary>
@@ -32,47 +30,34 @@ Namespace My.Resources
             End Get
         End Property
 
-        '''<summary>
-        '''  Overrides the current thread's CurrentUICulture property for all
-        '''  resource lookups using this strongly typed resource class.
-        '''</summary>
-        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>
-        Friend Property Culture() As Global.System.Globalization.CultureInfo
-            Get
-                Return resourceCulture
-            End Get
-            Set(ByVal value As Global.System.Globalization.CultureInfo)
-                resourceCulture = value
-            End Set
-        End Property
 
         Friend ReadOnly Property lang_de() As String
             Get
-                Return ResourceManager.GetString("lang_de", resourceCulture)
+                Return ResourceManager.GetString("lang_de")
             End Get
         End Property
 
         Friend ReadOnly Property lang_en() As String
             Get
-                Return ResourceManager.GetString("lang_en", resourceCulture)
+                Return ResourceManager.GetString("lang_en")
             End Get
         End Property
 
         Friend ReadOnly Property lang_it() As String
             Get
-                Return ResourceManager.GetString("lang_it", resourceCulture)
+                Return ResourceManager.GetString("lang_it")
             End Get
         End Property
 
         Friend ReadOnly Property MoR() As Global.System.Drawing.Icon
             Get
-                Return CType(ResourceManager.GetObject("MoR", resourceCulture), Global.System.Drawing.Icon)
+                Return CType(ResourceManager.GetObject("MoR"), Global.System.Drawing.Icon)
             End Get
         End Property
 
         Friend ReadOnly Property SeldeRa() As Global.System.Drawing.Icon
             Get
-                Return CType(ResourceManager.GetObject("SeldeRa", resourceCulture), Global.System.Drawing.Icon)
+                Return CType(ResourceManager.GetObject("SeldeRa"), Global.System.Drawing.Icon)
             End Get
         End Property
     End Module

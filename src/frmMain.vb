@@ -821,7 +821,7 @@ Public Class frmMain
 
     ''' <summary>
     ''' Also used to rebuild the list, not only for a new document. It clears the changed flag,
-    ''' the file-type label and the icon, so callers that rebuild set these again afterwards.
+    ''' the file-type label and the icon; RestoreScrollView puts the label and the icon back.
     ''' </summary>
     Private Sub NewFile(Optional ByVal FileType As String = "?")
         IsListCronoTimerChanged = False
@@ -1456,10 +1456,15 @@ Public Class frmMain
 
     ''' <summary>
     ''' Rebuilds the whole list in the given order, making new panels from each panel's Tag.
-    ''' NewFile inside clears the changed flag, so callers set it again.
+    ''' NewFile inside clears the changed flag, so callers set it again; the file-type label and
+    ''' the icon are kept.
     ''' </summary>
     Private Sub RestoreScrollView(ByVal lst As List(Of PanelWatch))
+        Dim sFileType As String = lblFileType.Text
+        Dim icoFile As System.Drawing.Icon = Icon
         NewFile()
+        lblFileType.Text = sFileType
+        Icon = icoFile
         Dim pnl As PanelWatch
         For i As Integer = 0 To lst.Count - 1
             pnl = lst(i)

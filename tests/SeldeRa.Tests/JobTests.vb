@@ -155,9 +155,12 @@ Public Class JobTests
     <Fact>
     Sub ContextMenu_AddsDuplicatesAndMovesSectorsAndStages()
         Dim f As frmMain = NewPlan(10, 20, 30)
+        Dim iconShown As Icon = f.Icon
         Menu(f, Panels(f)(2), f.cxtUp)
         Assert.Equal("00:00:10.00 00:00:30.00 00:00:20.00", Times(f))
         Assert.Equal("00:00:00.00 00:00:10.00 00:00:40.00", Starts(f))
+        Assert.Equal("File for: Crono-Mille-Miglia", f.lblFileType.Text)
+        Assert.Same(iconShown, f.Icon)
         Menu(f, Panels(f)(0), f.cxtDown)
         Assert.Equal("00:00:30.00 00:00:10.00 00:00:20.00", Times(f))
         Menu(f, Panels(f)(0), f.cxtUp, "OK")

@@ -192,7 +192,6 @@ Public Class frmMain
         AddHandler pnl.btnDelete.Click, AddressOf btnDelete_Click
         AddHandler pnl.cbxSelect.Click, AddressOf cbxSelect_Click
         AddHandler pnl.tbtn.CheckedChanged, AddressOf tbtn_CheckedChanged
-        AddHandler pnl.MouseDown, AddressOf pnlWatch_MouseDown
         AddHandler pnl.rbtnCrono.Click, AddressOf rbtnCrono_Click
         AddHandler pnl.rbtnTimer.Click, AddressOf rbtnTimer_Click
         AddHandler pnl.btnTime.Lock, AddressOf RaceButton_Lock
@@ -1276,15 +1275,6 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' ItemClicked reads the panel from this Tag; the menu is attached only to panels.
-    ''' </summary>
-    Private Sub pnlWatch_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
-        If e.Button = MouseButtons.Right Then
-            raceContextMenu.Tag = sender
-        End If
-    End Sub
-
-    ''' <summary>
     ''' Nothing here runs while select mode is on. lst snapshots the current panel order, and
     ''' index is the 1-based position of the clicked panel, so lst(index - 1) is that panel.
     ''' </summary>
@@ -1293,7 +1283,7 @@ Public Class frmMain
         Dim pnl2, pnl As PanelWatch
         Dim index As Integer
         Dim lst As New List(Of PanelWatch)
-        pnl = CType(CType(sender, ContextMenuStrip).Tag, PanelWatch)
+        pnl = CType(CType(sender, ContextMenuStrip).SourceControl, PanelWatch)
         Dim ScrollPosition As Double
         If Not pnlCancelSelektModus.Visible Then
             race = CType(pnl.Tag, RaceProperty)

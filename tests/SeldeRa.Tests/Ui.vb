@@ -129,11 +129,17 @@ Friend Module Ui
         Answering(Sub() Click(btn.lblLockButton), keys.Concat({"OK"}).ToArray())
     End Sub
 
-    ''' <summary>Right-clicks a panel and picks an item of its context menu.</summary>
+    ''' <summary>
+    ''' Right-clicks the number label of a panel and picks an item of the context menu. The label
+    ''' hands the WM_CONTEXTMENU on to the panel, which opens its menu as a real right-click does.
+    ''' </summary>
     Friend Sub Menu(f As frmMain, pnl As PanelWatch, item As ToolStripMenuItem, ParamArray steps As Object())
-        MouseDown(pnl, MouseButtons.Right)
+        Dim at As Point = pnl.lblNumber.PointToScreen(New Point(2, 2))
+        Dim msg As Message = Message.Create(pnl.lblNumber.Handle, &H7B, pnl.lblNumber.Handle, New IntPtr(at.Y << 16 Or at.X))
+        GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pnl.lblNumber, {msg})
         Dim clicked As MethodInfo = GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance)
         Answering(Sub() clicked.Invoke(f.raceContextMenu, {New ToolStripItemClickedEventArgs(item)}), steps)
+        f.raceContextMenu.Close()
     End Sub
 
     Friend Function Panels(f As frmMain) As List(Of PanelWatch)

@@ -291,7 +291,7 @@ Public Class frmMain
                 ' And binds tighter than Or. When a stage's first sector is deleted, its start
                 ' time and Autostart pass to the next remaining panel of the stage, which
                 ' becomes the first sector.
-                If race.Autostart > 0 Or IsMoRFile And race.IsFirstSektor Then
+                If Not IsMoRFile And race.Autostart > 0 Or IsMoRFile And race.IsFirstSektor Then
                     Dim nextRace As RaceProperty
                     For i As Integer = 0 To clvRaces.items.Count - 1
                         pnl = CType(clvRaces.items(i), PanelWatch)

@@ -50,6 +50,12 @@ Public Class JobTests
         Assert.Equal("1/1 1/2", Numbers(f))
         Assert.Equal("Autostart", Panels(f)(0).cbxAstart.Text)
         Assert.Equal("Synchronous start", Panels(f)(1).cbxAstart.Text)
+        Enter(Panels(f)(1).btnTime, "2", "0")
+        Menu(f, Panels(f)(0), f.cxtDuplicateTimer)
+        Answering(Sub() Panels(f)(1).btnDelete.PerformClick(), "Yes")
+        Assert.Equal("00:00:00.00", Panels(f)(0).btnStartTime.Text)
+        Assert.True(Race(Panels(f)(0)).IsFirstSektor)
+        Assert.True(Panels(f)(0).tbtn.Visible)
     End Sub
 
     <Fact>

@@ -517,6 +517,7 @@ Public Class frmMain
                     SetKmh(CYSARIAKeyboard.result)
             End Select
         End If
+        CYSARIAKeyboard.Dispose()
     End Sub
 
     Private Sub SetTimer(ByVal time As Long)

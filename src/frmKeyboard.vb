@@ -2,7 +2,7 @@ Imports System.Globalization
 
 Public Class frmKeyboard
 
-  Private Declare Function SetFocusAPI Lib "user32" Alias "SetFocus" (ByVal hwnd As Long) As Long
+  Private Declare Function SetFocusAPI Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
   Dim txtTemp As New TextBox
   Dim DecimalSeparator As String
@@ -73,31 +73,31 @@ Public Class frmKeyboard
       Select Case Inputtype
         Case 0
           ' Time input is read at fixed positions as "hh:mm:ss[:uu]". Shorter input throws and
-          ' leaves the "00" defaults.
+          ' leaves the "00" defaults. The keypad's field is set first, so its keys still work.
+          txtTemp = txtStunde
           txtStunde.Text = Inputvalue.Substring(0, 2)
           txtMinute.Text = Inputvalue.Substring(3, 2)
           txtSecunde.Text = Inputvalue.Substring(6, 2)
           SetFocusAPI(txtStunde.Handle)
-          txtTemp = txtStunde
         Case 1, 4
+          txtTemp = txtSecunde
           txtStunde.Text = Inputvalue.Substring(0, 2)
           txtMinute.Text = Inputvalue.Substring(3, 2)
           txtSecunde.Text = Inputvalue.Substring(6, 2)
           txtHundredths.Text = Inputvalue.Substring(9, 2)
           SetFocusAPI(txtSecunde.Handle)
-          txtTemp = txtSecunde
         Case 2, 5
           ' Without the separator, IndexOf returns -1 and Substring throws, so the message below
           ' is shown.
+          txtTemp = txtKm
           txtKm.Text = Inputvalue.Substring(0, Inputvalue.IndexOf(DecimalSeparator))
           txtm.Text = Inputvalue.Substring(Inputvalue.IndexOf(DecimalSeparator) + 1)
           SetFocusAPI(txtKm.Handle)
-          txtTemp = txtKm
         Case 3
+          txtTemp = txtKmh
           txtKmh.Text = Inputvalue.Substring(0, Inputvalue.IndexOf(DecimalSeparator))
           txtKmm.Text = Inputvalue.Substring(Inputvalue.IndexOf(DecimalSeparator) + 1)
           SetFocusAPI(txtKmh.Handle)
-          txtTemp = txtKmh
       End Select
     Catch ex As Exception
       MsgBox("Incorrect input format!", MsgBoxStyle.Critical)

@@ -142,9 +142,10 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Sub Keypad_ValueWithoutTheSeparatorShowsTheFormatError()
-        Keypad("12", 2, "OK", "Cancel")
+    Sub Keypad_ValueWithoutTheSeparatorShowsTheFormatErrorAndTheKeysStillWork()
+        Dim k As frmKeyboard = Keypad("12", 2, "OK", "5", "OK")
         Assert.Equal({"Incorrect input format!"}, Messages)
+        Assert.Equal(5000, k.result)
     End Sub
 
     <Fact>

@@ -14,8 +14,8 @@ Module mBBL
     Public Function getConvertTickTo_zs(ByVal t As Long) As String
         Dim t1 As Long = Math.Abs(t)
         Dim tspn As New TimeSpan(t1)
-        ' Hundredths of a second. Division with / gives a Double, so 450 ms gives 45.
-        Return String.Format("{0:00}", tspn.Milliseconds / 10)
+        ' Hundredths of a second. Integer division with \ cuts the rest, so 459 ms gives 45.
+        Return String.Format("{0:00}", tspn.Milliseconds \ 10)
     End Function
 
 
@@ -52,8 +52,8 @@ Module mBBL
     Public Function getConvertTickTo_mssz(ByVal time As Long) As String
         Dim t As Long = Math.Abs(time)
         Dim tspn As New TimeSpan(t)
-        ' Milliseconds / 100 gives tenths padded to two digits, so 300 ms gives 03.
-        Return String.Format("{0:00}:{1:00}.{2:00}", tspn.Minutes, tspn.Seconds, tspn.Milliseconds / 100)
+        ' Milliseconds \ 100 gives tenths padded to two digits, so 399 ms gives 03.
+        Return String.Format("{0:00}:{1:00}.{2:00}", tspn.Minutes, tspn.Seconds, tspn.Milliseconds \ 100)
     End Function
 
     Public Function DezTrennzeichen() As String

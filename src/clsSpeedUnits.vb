@@ -19,10 +19,11 @@ Public Class clsSpeedUnits
         Dim Distance As Double = ConvertDistanceToMeter(intLapDistance)
         Select Case Index
             Case 0, 1
-                ' Index 0 with a distance of 1000 and a Time of 60 gives 1000 / 60 * 3600 = 60000.
+                ' Index 0 with a distance of 1000 and a Time of 60 gives 1000 / 60 * 3600 = 60000;
+                ' getDistance turns the metric value back into miles for Index 1.
                 ' A result of 0 formats as "" under "#.##". A Time of 0 yields infinity rather
                 ' than an exception, because Distance is Double.
-                Return (Distance / Time * 3600).ToString("#.##")
+                Return (getDistance(Distance) / Time * 3600).ToString("#.##")
             Case Else
                 Return ""
         End Select

@@ -10,7 +10,7 @@ Public Class LockButton
     Private IsLocked As Boolean
     Private Colorlocked As Color
     Private Colorunlocked As Color
-    Private btnColor As Color
+    Private btnColor As Color = Color.FromArgb(128, 128, 128)
     Public Event Click(ByVal sender As Object, ByVal e As EventArgs)
     Public Event Lock(ByVal sender As Object, ByVal e As EventArgs)
 
@@ -173,21 +173,22 @@ Public Class LockButton
         myPath.AddArc(X, Y, intCornerRadius, intCornerRadius, 180, 90)
         myPath.CloseFigure()
 
-        'This sets the color of the back
-        If Me.Enabled Then
-            btnColor = System.Drawing.Color.FromArgb(128, 128, 128)
-        Else
-            btnColor = System.Drawing.Color.FromArgb(192, 192, 192)
+        'This sets the color of the back: btnColor, which the time label lightens while it is pressed
+        Dim backColor As Color = btnColor
+        If Not Me.Enabled Then
+            backColor = System.Drawing.Color.FromArgb(192, 192, 192)
         End If
 
-        e.Graphics.DrawPath(New Pen(Color.Gray, 1), myPath)
-        e.Graphics.FillPath(New SolidBrush(btnColor), myPath)
+        Using myPen As New Pen(Color.Gray, 1), myBrush As New SolidBrush(backColor)
+            e.Graphics.DrawPath(myPen, myPath)
+            e.Graphics.FillPath(myBrush, myPath)
+        End Using
+        myPath.Dispose()
     End Sub
 
     Private Sub lblLock_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLock.Click
-        ' This toggles the field only. lblLock's glyph and colour change only through the
-        ' LockClose setter.
-        IsLocked = Not IsLocked
+        ' The LockClose setter toggles the state together with lblLock's glyph and colour.
+        LockClose = Not IsLocked
         ' Raised after the toggle, so handlers see the new state through IsLockClosed.
         RaiseEvent Lock(Me, e)
     End Sub

@@ -55,6 +55,10 @@ Public Class CustomListView
         items.RemoveAt(Index)
         heights.RemoveAt(Index)
         sv.Controls.RemoveAt(Index)
+        ' The extra divider above the first item goes with the last item.
+        If items.Count = 0 Then
+            sv.Height = sv.Height - dividerHeight
+        End If
 
     End Sub
 
@@ -117,6 +121,7 @@ Public Class CustomListView
             items.Insert(Index, Pnl)
             heights.Insert(Index, ItemHeight)
             sv.Controls.Add(Pnl)
+            sv.Controls.SetChildIndex(Pnl, Index)
         End If
         sv.Height = sv.Height + ItemHeight - InitialHeight + IsNewView
         ' The extra divider above the first item is added once, when the list holds one item.

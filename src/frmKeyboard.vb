@@ -66,7 +66,6 @@ Public Class frmKeyboard
       Me.Height = pnlForKm.Height + pnlKey.Height
     End If
 
-    Me.Height = Me.Height
     Me.Width = pnlKey.Width
 
     Try

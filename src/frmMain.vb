@@ -104,8 +104,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub btnAddRace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddRace.Click
         Dim newRace As New RaceProperty
-        Dim lastRace As New RaceProperty
-        newRace = New RaceProperty
+        Dim lastRace As RaceProperty
         newRace.Autostart = AutoStartSplit.AutoStartVisible
         newRace.IsFirstSektor = True
         If clvRaces.items.Count = 0 Then

@@ -428,7 +428,7 @@ Public Class frmMain
         Dim pnl As PanelWatch
         Dim race As RaceProperty
         Dim btn As LockButton
-        Dim NextStart As Double
+        Dim NextStart As Long
         Dim i As Integer
         For i = 0 To clvRaces.items.Count - 1
             race = CType(clvRaces.items(i).Tag, RaceProperty)
@@ -446,7 +446,7 @@ Public Class frmMain
             race = CType(pnl.Tag, RaceProperty)
             btn = pnl.btnStartTime
             If RaceNumber = race.RaceNumber Then
-                race.Starttime = CLng(NextStart)
+                race.Starttime = NextStart
                 btn.Text = mBBL.getConvertTickToHHmmsszs(race.Starttime)
                 pnl.Tag = race
                 NextStart = race.Starttime + race.Timefield

@@ -21,7 +21,7 @@ Public Class clsMap
         Next
         Return False
     End Function
-    Public Function GetKey(ByVal Key As Object) As Object
+    Public Function GetValue(ByVal Key As Object) As Object
         For Each i As Item In map
             If i.key.Trim = Key Then
                 Return i.Value

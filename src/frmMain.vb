@@ -1007,35 +1007,35 @@ Public Class frmMain
             For Each key As Object In map.Keys()
                 Select Case key
                     Case "starttime"
-                        race.Starttime = CLng(map.GetKey(key))
+                        race.Starttime = CLng(map.GetValue(key))
                     Case "Timefield"
-                        race.Timefield = CLng(map.GetKey(key))
+                        race.Timefield = CLng(map.GetValue(key))
                     Case "RaceNumber"
-                        race.RaceNumber = CInt(map.GetKey(key))
+                        race.RaceNumber = CInt(map.GetValue(key))
                     Case "Autostart"
-                        race.Autostart = CInt(map.GetKey(key))
+                        race.Autostart = CInt(map.GetValue(key))
                     Case "Autosplit"
-                        race.Autosplit = CInt(map.GetKey(key))
+                        race.Autosplit = CInt(map.GetValue(key))
                     Case "km"
                         ' The file uses "." as decimal point, so it is swapped for the local
                         ' separator before CDbl.
-                        race.km = CDbl(map.GetKey(key).ToString().Replace(".", sDecimalzeichen))
+                        race.km = CDbl(map.GetValue(key).ToString().Replace(".", sDecimalzeichen))
                     Case "kmh"
-                        race.kmh = CDbl(map.GetKey(key).ToString().Replace(".", sDecimalzeichen))
+                        race.kmh = CDbl(map.GetValue(key).ToString().Replace(".", sDecimalzeichen))
                     Case "RaceName"
-                        race.RaceName = CStr(map.GetKey(key))
+                        race.RaceName = CStr(map.GetValue(key))
                     Case "color"
-                        race.color = CInt(map.GetKey(key))
+                        race.color = CInt(map.GetValue(key))
                     Case "index"
-                        race.index = CInt(map.GetKey(key))
+                        race.index = CInt(map.GetValue(key))
                     Case "Checked"
-                        race.Checked = CBool(map.GetKey(key))
+                        race.Checked = CBool(map.GetValue(key))
                     Case "Visible"
-                        race.Visible = CBool(map.GetKey(key))
+                        race.Visible = CBool(map.GetValue(key))
                     Case "IsCountdown"
-                        race.IsCountdown = CBool(map.GetKey(key))
+                        race.IsCountdown = CBool(map.GetValue(key))
                     Case "IsFirstSektor"
-                        race.IsFirstSektor = CBool(map.GetKey(key))
+                        race.IsFirstSektor = CBool(map.GetValue(key))
                 End Select
             Next
             lstCronoTimer.Add(race)

@@ -22,9 +22,9 @@ Public Class RuleTests
     Sub FileLine_ReadsPairsAndGivesAPartWithoutOneEqualsAnEmptyValue()
         Dim map As clsMap = mBBL.ConvertStringToMap("{A=2BT, B=Test, C, D=x=y}")
         Assert.Equal({"A", "B", "C", "D"}, map.Keys().Cast(Of String)().ToArray())
-        Assert.Equal("Test", map.GetKey("B"))
-        Assert.Equal("", map.GetKey("C"))
-        Assert.Equal("", map.GetKey("D"))
+        Assert.Equal("Test", map.GetValue("B"))
+        Assert.Equal("", map.GetValue("C"))
+        Assert.Equal("", map.GetValue("D"))
         Assert.Equal(0, mBBL.ConvertStringToMap("").Size)
     End Sub
 
@@ -50,11 +50,11 @@ Public Class RuleTests
         map.Put("a", "2")
         Assert.True(map.ContainsKey("a"))
         Assert.False(map.ContainsKey(" a"))
-        Assert.Equal("1", map.GetKey("a"))
+        Assert.Equal("1", map.GetValue("a"))
         map.Remove("a")
         Assert.Equal(1, map.Size)
-        Assert.Equal("2", map.GetKey("a"))
-        Assert.Equal("", map.GetKey("b"))
+        Assert.Equal("2", map.GetValue("a"))
+        Assert.Equal("", map.GetValue("b"))
     End Sub
 
     <Fact>

@@ -25,7 +25,7 @@ Module mBBL
     ''' </summary>
     Public Function getConvertTickToHHmmsszs(ByVal time As Long) As String
 
-        Dim Stunden, Minuten, Sekunden, Zehntel As Integer
+        Dim Stunden, Minuten, Sekunden, Hundertstel As Integer
         Dim ss As String = ""
         Dim t As Long = Math.Abs(time)
 
@@ -33,12 +33,12 @@ Module mBBL
             ss = "-"
         End If
 
-        Zehntel = CInt(Fix(t / 10) Mod 100)
+        Hundertstel = CInt(Fix(t / 10) Mod 100)
         Sekunden = CInt(Fix(t / 1000) Mod 60)
         Minuten = CInt(Fix(t / 60000) Mod 60)
         Stunden = CInt(Fix(t / 3600000) Mod 24)
 
-        Return ss & Stunden.ToString("00") & ":" & Minuten.ToString("00") & ":" & Sekunden.ToString("00") & "." & Zehntel.ToString("00")
+        Return ss & Stunden.ToString("00") & ":" & Minuten.ToString("00") & ":" & Sekunden.ToString("00") & "." & Hundertstel.ToString("00")
 
     End Function
 

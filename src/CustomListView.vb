@@ -85,12 +85,12 @@ Public Class CustomListView
     End Sub
     Private Sub InsertAtImpl(ByVal Index As Integer, ByVal Pnl As Control, ByVal ItemHeight As Integer, ByVal Value As Object, ByVal InitialHeight As Integer)
         Pnl.Height = ItemHeight
-        Dim IsNewView As Integer
+        Dim NewDivider As Integer
         ' A divider is added only for a new item. A non-zero InitialHeight marks a replacement.
         If InitialHeight = 0 Then
-            IsNewView = dividerHeight
+            NewDivider = dividerHeight
         Else
-            IsNewView = 0
+            NewDivider = 0
         End If
         ' Appending places the item at sv.Height. After Clear, a first item of 40 sits at Top 2
         ' and leaves sv at 44, so the next item starts at 44.
@@ -114,7 +114,7 @@ Public Class CustomListView
             ' Existing items from Index onward move down before the new panel is inserted.
             For i As Integer = Index To items.Count - 1
                 Dim p As Control = items(i)
-                p.Top = p.Top + ItemHeight - InitialHeight + IsNewView
+                p.Top = p.Top + ItemHeight - InitialHeight + NewDivider
             Next
             Pnl.Location = New System.Drawing.Point(intPadding, Top)
             values.Insert(Index, Value)
@@ -123,10 +123,10 @@ Public Class CustomListView
             sv.Controls.Add(Pnl)
             sv.Controls.SetChildIndex(Pnl, Index)
         End If
-        sv.Height = sv.Height + ItemHeight - InitialHeight + IsNewView
+        sv.Height = sv.Height + ItemHeight - InitialHeight + NewDivider
         ' The extra divider above the first item is added once, when the list holds one item.
         If items.Count = 1 Then
-            sv.Height = sv.Height + IsNewView
+            sv.Height = sv.Height + NewDivider
         End If
     End Sub
     Public Sub Add(ByVal Pnl As Control, ByVal ItemHeight As Integer, ByVal Value As Object)

@@ -149,7 +149,7 @@ Public Class LockButton
         End Set
 
     End Property
-    Private Sub MyControl_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
+    Private Sub LockButton_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
         Dim X As Integer = 0
         Dim Y As Integer = 0

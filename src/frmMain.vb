@@ -290,7 +290,7 @@ Public Class frmMain
                 ' And binds tighter than Or. When a stage's first sector is deleted, its start
                 ' time and Autostart pass to the next remaining panel of the stage, which
                 ' becomes the first sector.
-                If Not IsMoRFile And race.Autostart > 0 Or IsMoRFile And race.IsFirstSektor Then
+                If Not IsMoRFile And race.Autostart > AutoStartSplit.AutoStartDisabled Or IsMoRFile And race.IsFirstSektor Then
                     Dim nextRace As RaceProperty
                     For i As Integer = 0 To clvRaces.items.Count - 1
                         pnl = CType(clvRaces.items(i), PanelWatch)
@@ -1326,7 +1326,7 @@ Public Class frmMain
                 Case cxtUp.Name
                     ' On a collapsed stage head the whole stage moves; otherwise a single
                     ' sector moves inside its stage.
-                    If race.RaceNumber > 1 And race.Autostart > 0 And pnl.tbtn.Checked Then
+                    If race.RaceNumber > 1 And race.Autostart > AutoStartSplit.AutoStartDisabled And pnl.tbtn.Checked Then
                         SchwichRace(False, lst, race, ScrollPosition)
                     ElseIf index > mBBL.getIndexRaceMin(lst, race.RaceNumber) Then
                         pnl2 = lst(index - 2)

@@ -42,13 +42,11 @@ Public Class CustomListView
         Return values(Index)
     End Function
     Public Sub RemoveAt(ByVal Index As Integer)
-        Dim Pnl As Control = CType(items(Index), Control)
         ' Later items move up by the removed height plus the divider: 40 + 2 = 42 px. This runs
         ' before the lists are shortened, because it reads heights(Index).
         For i As Integer = Index + 1 To values.Count - 1
             Dim p As Control = items(i)
-            Dim Top As Integer = p.Top - heights(Index) - dividerHeight
-            p.Top = Top
+            p.Top = p.Top - heights(Index) - dividerHeight
         Next
         sv.Height = sv.Height - heights(Index) - dividerHeight
         values.RemoveAt(Index)
@@ -68,7 +66,6 @@ Public Class CustomListView
     End Sub
 
     Public Sub ReplaceAt(ByVal Index As Integer, ByVal pnl As Panel, ByVal ItemHeight As Integer, ByVal Value As Object)
-        Dim Pnl2 As Control = CType(items(Index), Control)
         Dim initialHeight As Integer = heights(Index)
         values.RemoveAt(Index)
         items.RemoveAt(Index)
@@ -169,7 +166,7 @@ Public Class CustomListView
     ''' </summary>
     Public Sub ShowOnlyVisible()
         Dim c As Control
-        Dim Top, NumShown As Integer
+        Dim Top As Integer
         sv.Height = 0
         For i As Integer = 0 To items.Count - 1
             c = CType(items(i), Control)
@@ -184,7 +181,6 @@ Public Class CustomListView
                 If i = 0 Then
                     sv.Height = sv.Height + dividerHeight
                 End If
-                NumShown += 1
             End If
         Next
     End Sub

@@ -997,7 +997,7 @@ Public Class frmMain
     ''' ColorAllPanel.
     ''' </summary>
     Private Sub AddListCronoTimer(ByVal Timerlist As List(Of String))
-        Dim map As New clsMap
+        Dim map As clsMap
         Me.Cursor = Cursors.WaitCursor
         lstCronoTimer.Clear()
         Dim race As RaceProperty
